@@ -208,6 +208,17 @@ Public Class SudokuGamegrid
         End Set
     End Property
 
+    Public Sub New()
+        MyBase.New()
+
+        ' SizeChanged disposes the old fonts, so both exist before InitializeComponent sizes the
+        ' control.
+        _penfont = New Font("Arial", 8)
+        _pencilfont = New Font("Arial", 4)
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+    End Sub
+
     <DllImport("user32.dll")> _
     Private Shared Function LoadCursorFromFile(ByVal fileName As String) As IntPtr
 
@@ -261,12 +272,12 @@ Public Class SudokuGamegrid
             Dim qx As Integer = x \ 3
             ' Left edge of column x, without the centring offset used in DrawNonet. Example:
             ' square width 30, border 4, x = 4 gives 1*90 + 4 + 4 + 30 = 128.
-            Dim sx As Integer = qx * (3 * _squarewidth) + qx * BorderThickness + BorderThickness + x Mod 3 * _squarewidth
+            Dim sx As Integer = qx * (3 * _squarewidth) + qx * BorderThickness + BorderThickness + (x Mod 3) * _squarewidth
 
             For y As Integer = 0 To 8
                 If Gameboard.Square(x, y).Value = CrossHatchNumber Then
                     Dim qy As Integer = y \ 3
-                    Dim sy As Integer = qy * (3 * _squareheight) + qy * BorderThickness + BorderThickness + y Mod 3 * _squareheight
+                    Dim sy As Integer = qy * (3 * _squareheight) + qy * BorderThickness + BorderThickness + (y Mod 3) * _squareheight
 
                     ' An arrow runs left from the cell unless both nonets to the left already hold
                     ' the number. For qx = 1, Max(qx - 2, 0) is the same nonet as qx - 1, so only
@@ -346,8 +357,8 @@ Public Class SudokuGamegrid
                             ' Pencil marks sit on a 3x3 mini grid inside the cell. Digit 5 gives
                             ' column (4 Mod 3) = 1 and row 4 \ 3 = 1, the centre; digit 9 gives
                             ' the bottom right.
-                            sx = cx + _squarewidth \ 3 * ((x2 - 1) Mod 3) + 1
-                            sy = cy + _squareheight \ 3 * ((x2 - 1) \ 3) + 1
+                            sx = cx + (_squarewidth \ 3) * ((x2 - 1) Mod 3) + 1
+                            sy = cy + (_squareheight \ 3) * ((x2 - 1) \ 3) + 1
                             g.DrawString(CStr(x2), _pencilfont, br, CSng(sx), CSng(sy))
                         Next
                         br.Dispose()
@@ -373,7 +384,7 @@ Public Class SudokuGamegrid
         b.Dispose()
     End Sub
 
-    Private Sub SudokuGamegrid_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SudokuGamegrid_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         ' Four border bands per axis: two outer and two between nonets. Example: (520 - 16) \ 9 =
         ' 56.
         _squarewidth = (Me.Width - BorderThickness * 4) \ 9
@@ -389,7 +400,7 @@ Public Class SudokuGamegrid
     End Sub
 
 #Region "Initialization"
-    Private Sub SudokuGamegrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub SudokuGamegrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If DisplayOnly Then Return
         Select Case e.KeyCode
             Case Keys.Left
@@ -451,7 +462,7 @@ Public Class SudokuGamegrid
         End Select
     End Function
 
-    Private Sub SudokuGamegrid_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub SudokuGamegrid_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         If DisplayOnly Then Return
         ' Each axis is tested against the three nonet bands. A click on a border band matches none
         ' of them and leaves that coordinate unchanged.
@@ -587,7 +598,7 @@ Public Class SudokuGamegrid
 #End Region
 
 #Region "Initialization"
-    Private Sub SudokuGamegrid_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SudokuGamegrid_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Me.DesignMode Then Return
         ' Directory of the executable, including its trailing separator.
         Dim s As String = Application.ExecutablePath.Substring(0, Application.ExecutablePath.Length - Path.GetFileName(Application.ExecutablePath).Length)

@@ -1,0 +1,68 @@
+Imports System.Reflection
+
+''' <summary>
+''' Drives the windows as a player would: waits while pumping messages, and answers the modal
+''' dialogs and message boxes that a step opens, so that no test hangs on one.
+''' </summary>
+Module UI
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30)
+        Dim limit As Date = Now.AddSeconds(seconds)
+        Do Until condition()
+            If Now > limit Then Throw New TimeoutException("Waited " & seconds & " s in vain.")
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Runs the step; each modal form it opens, message boxes included, is handed to the answers
+    ''' in turn. Returns the text of each, the message for a message box.
+    ''' </summary>
+    Public Function Answering(ByVal [step] As Action, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim handled As New List(Of Form)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Modal AndAlso f.Visible AndAlso Not handled.Contains(f) AndAlso handled.Count < answers.Length Then
+                                       handled.Add(f)
+                                       seen.Add(MessageOf(f))
+                                       answers(handled.Count - 1)(f)
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            [step]()
+        Finally
+            t.Stop()
+        End Try
+        Return seen
+    End Function
+
+    Public Function MessageOf(ByVal f As Form) As String
+        Dim field As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return If(field Is Nothing, f.Text, CStr(field.GetValue(f)))
+    End Function
+
+    ''' <summary>Answers a message box or dialog with this result.</summary>
+    Public Function Reply(ByVal result As DialogResult) As Action(Of Form)
+        Return Sub(f) f.DialogResult = result
+    End Function
+
+    Public Function NewMain() As frmMain
+        Settings.SetValue("UpdateCheck", Now)
+        Dim f As New frmMain
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Public Sub Generate(ByVal f As frmMain, ByVal start As Action)
+        f.SudokuGamegrid1.Status = GameStatus.Generating
+        start()
+        WaitFor(Function() f.SudokuGamegrid1.Status = GameStatus.Playing)
+    End Sub
+End Module
