@@ -52,6 +52,11 @@ Module UI
         Return Sub(f) f.DialogResult = result
     End Function
 
+    ''' <summary>Accepts a file dialog on the file name it was given.</summary>
+    Public Sub AcceptFile(ByVal d As Form)
+        d.AcceptButton.PerformClick()
+    End Sub
+
     Public Function NewMain() As frmMain
         Settings.SetValue("UpdateCheck", Now)
         Dim f As New frmMain
@@ -65,4 +70,33 @@ Module UI
         start()
         WaitFor(Function() f.SudokuGamegrid1.Status = GameStatus.Playing)
     End Sub
+End Module
+
+Module Grid
+    ''' <summary>A key pressed on the grid, as Windows Forms hands it to the control.</summary>
+    Public Sub Press(ByVal g As SudokuGamegrid, ByVal key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New KeyEventArgs(key)})
+    End Sub
+
+    Public Sub Click(ByVal g As SudokuGamegrid, ByVal x As Integer, ByVal y As Integer)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    End Sub
+
+    ''' <summary>The grid as painted, and how many of its pixels have this colour.</summary>
+    Public Function Pixels(ByVal g As SudokuGamegrid, ByVal c As Color) As Integer
+        Dim shot As New Bitmap(g.Width, g.Height)
+        g.DrawToBitmap(shot, New Rectangle(Point.Empty, shot.Size))
+        For x As Integer = 0 To shot.Width - 1
+            For y As Integer = 0 To shot.Height - 1
+                If shot.GetPixel(x, y).ToArgb = c.ToArgb Then Pixels += 1
+            Next
+        Next
+    End Function
+
+    ''' <summary>The first square that is empty (and so not a given), or locked.</summary>
+    Public Function FirstSquare(ByVal game As SudokuGame, ByVal locked As Boolean) As Point
+        For i As Integer = 0 To 80
+            If game.GameBoard.Square(i Mod 9, i \ 9).Locked = locked Then Return New Point(i Mod 9, i \ 9)
+        Next
+    End Function
 End Module
