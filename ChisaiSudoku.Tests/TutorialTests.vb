@@ -53,7 +53,7 @@ Public Class TutorialTests
 
         Assert.Equal("Pencil Marks", t.lblTitle.Text)
         Follow(t, "PencilValues")
-        Assert.Equal({5, 8, 9}, f.Game.GameBoard.Square(3, 1).Possibilities.Cast(Of Integer))
+        Assert.Equal({5, 8, 9}, f.Game.GameBoard.Square(5, 1).Possibilities.Cast(Of Integer))
         t.btnNext.PerformClick()
 
         Assert.Equal("Hints", t.lblTitle.Text)
