@@ -86,11 +86,13 @@ Module Grid
     Public Function Pixels(ByVal g As SudokuGamegrid, ByVal c As Color) As Integer
         Dim shot As New Bitmap(g.Width, g.Height)
         g.DrawToBitmap(shot, New Rectangle(Point.Empty, shot.Size))
+        Dim count As Integer
         For x As Integer = 0 To shot.Width - 1
             For y As Integer = 0 To shot.Height - 1
-                If shot.GetPixel(x, y).ToArgb = c.ToArgb Then Pixels += 1
+                If shot.GetPixel(x, y).ToArgb = c.ToArgb Then count += 1
             Next
         Next
+        Return count
     End Function
 
     ''' <summary>The first square that is empty (and so not a given), or locked.</summary>
@@ -98,5 +100,6 @@ Module Grid
         For i As Integer = 0 To 80
             If game.GameBoard.Square(i Mod 9, i \ 9).Locked = locked Then Return New Point(i Mod 9, i \ 9)
         Next
+        Throw New InvalidOperationException("No such square.")
     End Function
 End Module
