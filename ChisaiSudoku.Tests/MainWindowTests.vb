@@ -230,7 +230,24 @@ Public Class MainWindowTests
         Assert.Equal(0, f.SudokuGamegrid1.CrossHatchNumber)
         Assert.Equal(0, Pixels(f.SudokuGamegrid1, Color.Lime))
 
-        f.SudokuGamegrid1.SelectedSquare = FirstSquare(f.Game, True)
+        ' A down arrow runs through the middle of its square's column: sampled just below a square
+        ' in the last column of a nonet, where a misplaced arrow would miss.
+        Dim g As SudokuGamegrid = f.SudokuGamegrid1
+        Dim w As Integer = (g.Width - g.BorderThickness * 4) \ 9, h As Integer = (g.Height - g.BorderThickness * 4) \ 9
+        Dim shot As New Bitmap(g.Width, g.Height)
+        Dim found As Boolean
+        For Each x As Integer In {2, 5}
+            For y As Integer = 0 To 5
+                Dim value As Integer = f.Game.GameBoard.Square(x, y).Value
+                If value = 0 Then Continue For
+                g.CrossHatchNumber = value
+                g.DrawToBitmap(shot, New Rectangle(Point.Empty, shot.Size))
+                found = found Or shot.GetPixel((x \ 3 + 1) * g.BorderThickness + x * w + w \ 2, (y \ 3 + 1) * g.BorderThickness + (y + 1) * h + 3).ToArgb = Color.Lime.ToArgb
+            Next
+        Next
+        Assert.True(found)
+
+        g.SelectedSquare = FirstSquare(f.Game, True)
         f.SudokuGamegrid1.mnuCrossHatch.PerformClick()
         Dim given As Point = f.SudokuGamegrid1.SelectedSquare
         Assert.Equal(f.Game.GameBoard.Square(given.X, given.Y).Value, f.SudokuGamegrid1.CrossHatchNumber)

@@ -5,14 +5,33 @@ Imports System.Reflection
 ''' dialogs and message boxes that a step opens, so that no test hangs on one.
 ''' </summary>
 Module UI
+    ''' <summary>
+    ''' Errors raised in event handlers, which would otherwise open Windows Forms' error dialog and
+    ''' wait there; the next step that a test takes fails with the first of them.
+    ''' </summary>
+    Private Errors As New List(Of Exception)
+
+    Sub New()
+        AddHandler Application.ThreadException, Sub(sender, e) Errors.Add(e.Exception)
+    End Sub
+
+    Private Sub ThrowErrors()
+        If Errors.Count = 0 Then Return
+        Dim first As Exception = Errors(0)
+        Errors.Clear()
+        Throw New Exception("An event handler failed.", first)
+    End Sub
+
     Public Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 30)
         Dim limit As Date = Now.AddSeconds(seconds)
         Do Until condition()
             If Now > limit Then Throw New TimeoutException("Waited " & seconds & " s in vain.")
             Application.DoEvents()
+            ThrowErrors()
             Threading.Thread.Sleep(20)
         Loop
         Application.DoEvents()
+        ThrowErrors()
     End Sub
 
     ''' <summary>
@@ -39,6 +58,7 @@ Module UI
         Finally
             t.Stop()
         End Try
+        ThrowErrors()
         Return seen
     End Function
 
@@ -62,6 +82,7 @@ Module UI
         Dim f As New frmMain
         f.Show()
         Application.DoEvents()
+        ThrowErrors()
         Return f
     End Function
 
