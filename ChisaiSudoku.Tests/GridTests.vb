@@ -9,6 +9,12 @@ Public Class GridTests
         f.Dispose()
     End Sub
 
+    ''' <summary>Selects the game's first empty square.</summary>
+    Private Function SelectEmptySquare() As SudokuSquare
+        g.SelectedSquare = FirstSquare(f.Game, False)
+        Return f.Game.GameBoard.Square(g.SelectedSquare.X, g.SelectedSquare.Y)
+    End Function
+
     <Fact>
     Public Sub ClicksAndArrowsSelectAndDigitsEnter()
         Generate(f, Sub() f.mnuNewGame.PerformClick())
@@ -24,9 +30,7 @@ Public Class GridTests
         Press(g, Keys.Down)
         Assert.Equal(New Point(0, 0), g.SelectedSquare)
 
-        Dim empty As Point = FirstSquare(f.Game, False)
-        Dim square As SudokuSquare = f.Game.GameBoard.Square(empty.X, empty.Y)
-        g.SelectedSquare = empty
+        Dim square As SudokuSquare = SelectEmptySquare()
         Press(g, Keys.D7)
         Assert.Equal(7, square.Value)
         Press(g, Keys.NumPad3)
@@ -39,9 +43,7 @@ Public Class GridTests
     <Fact>
     Public Sub PencilTogglesMarksAndCtrlFlipsTheModeForOneDigit()
         Generate(f, Sub() f.mnuNewGame.PerformClick())
-        Dim empty As Point = FirstSquare(f.Game, False)
-        Dim square As SudokuSquare = f.Game.GameBoard.Square(empty.X, empty.Y)
-        g.SelectedSquare = empty
+        Dim square As SudokuSquare = SelectEmptySquare()
         Press(g, Keys.D4 Or Keys.Control)
         Assert.Equal(0, square.Value)
         Assert.Equal({4}, square.Possibilities.Cast(Of Integer))
