@@ -1,13 +1,8 @@
 <Collection("Windows")>
 Public Class GridTests
-    Implements IDisposable
+    Inherits MainFormTest
 
-    Private f As frmMain = NewMain()
     Private g As SudokuGamegrid = f.SudokuGamegrid1
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        f.Dispose()
-    End Sub
 
     ''' <summary>Selects the game's first empty square.</summary>
     Private Function SelectEmptySquare() As SudokuSquare

@@ -1,12 +1,6 @@
 <Collection("Windows")>
 Public Class MainWindowTests
-    Implements IDisposable
-
-    Private f As frmMain = NewMain()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        f.Dispose()
-    End Sub
+    Inherits MainFormTest
 
     Private Sub NewGame()
         Generate(f, Sub() f.mnuNewGame.PerformClick())

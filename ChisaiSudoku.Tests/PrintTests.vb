@@ -2,13 +2,7 @@ Imports System.Drawing.Printing
 
 <Collection("Windows")>
 Public Class PrintTests
-    Implements IDisposable
-
-    Private f As frmMain = NewMain()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        f.Dispose()
-    End Sub
+    Inherits MainFormTest
 
     Private Shared Function Options(ByVal inColor As Boolean, ByVal scale As Boolean) As Action(Of Form)
         Return Sub(d)

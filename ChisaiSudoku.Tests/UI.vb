@@ -124,3 +124,14 @@ Module Grid
         Throw New InvalidOperationException("No such square.")
     End Function
 End Module
+
+''' <summary>A test on a main window of its own, shown at the start and disposed at the end.</summary>
+Public MustInherit Class MainFormTest
+    Implements IDisposable
+
+    Protected f As frmMain = NewMain()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        f.Dispose()
+    End Sub
+End Class
