@@ -50,6 +50,17 @@ Public Class EngineTests
             Next
             Assert.InRange(game.GameBoard.FilledCount, 17, 80)
         Next
+        ' A game started while another is still being built comes out as it does on its own.
+        Dim twice As New SudokuGame
+        Dim refreshed As Integer
+        AddHandler twice.RefreshBoard, Sub() Threading.Interlocked.Increment(refreshed)
+        twice.NewGame(11)
+        twice.NewGame(12)
+        Dim limit As Date = Now.AddSeconds(60)
+        Do Until refreshed = 2 OrElse Now > limit
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.Equal(Generated(12).ToASCII(), twice.ToASCII())
     End Sub
 
     <Fact>

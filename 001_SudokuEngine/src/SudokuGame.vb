@@ -12,6 +12,7 @@ Partial Public Class SudokuGame
 	Private _gameboard As SudokuGameboard
 	Private _gamenumber As Integer
 	Private _randomizer As Random
+	Private _newgamethread As System.Threading.Thread
 
 	Public Sub New()
 		_difficulty = GameDifficulty.Easy
@@ -63,12 +64,15 @@ Partial Public Class SudokuGame
 
 	''' <summary>
 	''' Seeding the randomizer with the game number means the same number replays the same random
-	''' sequence for generation and removal.
+	''' sequence for generation and removal. A generation still running is waited for first, and so
+	''' are the calls below that change the board or share the solver's state with it.
 	''' </summary>
 	Public Sub NewGame(ByVal GameNumber As Integer, Optional ByVal NewGameDifficulty As GameDifficulty = GameDifficulty.Easy)
 		Dim NewGameThreadStart As New System.Threading.ThreadStart(AddressOf NewGameThread)
 		Dim MainThread As New System.Threading.Thread(NewGameThreadStart)
 
+		If _newgamethread IsNot Nothing Then _newgamethread.Join()
+		_newgamethread = MainThread
 		Difficulty = NewGameDifficulty
 		_gamenumber = GameNumber
 		_randomizer = New Random(GameNumber)
@@ -108,6 +112,7 @@ Partial Public Class SudokuGame
 	End Sub
 
 	Public Sub BlankGame()
+		If _newgamethread IsNot Nothing Then _newgamethread.Join()
 		_gamenumber = 0
 		For i As Integer = 0 To 8
 			For j As Integer = 0 To 8
@@ -119,6 +124,7 @@ Partial Public Class SudokuGame
 	End Sub
 
 	Public Function Hint(Optional ByVal UseLogic As Boolean = False) As HintResults
+		If _newgamethread IsNot Nothing Then _newgamethread.Join()
 		Hint = GetHint(Me, UseLogic)
 	End Function
 
@@ -129,6 +135,7 @@ Partial Public Class SudokuGame
 	''' </summary>
 	Public Sub SolveAll()
 		Dim TheHint As HintResults
+		If _newgamethread IsNot Nothing Then _newgamethread.Join()
 		Do
 			TheHint = GetHint(Me, True)
 			If TheHint.Success Then
@@ -153,6 +160,7 @@ Partial Public Class SudokuGame
 	Public Sub ShowPossibilities()
 		Dim OldDifficulty As GameDifficulty
 
+		If _newgamethread IsNot Nothing Then _newgamethread.Join()
 		' CalcPossibilities reads the game's Difficulty, so it is switched for the call and then
 		' restored. Easy applies only row, column and nonet elimination; Medium adds one pass of
 		' the deeper rules.
@@ -166,6 +174,7 @@ Partial Public Class SudokuGame
 	Public Sub ShowAllPossibilities()
 		Dim OldDifficulty As GameDifficulty
 
+		If _newgamethread IsNot Nothing Then _newgamethread.Join()
 		OldDifficulty = Me.Difficulty
 		Difficulty = GameDifficulty.Medium
 		GetPossibilities(Me)
@@ -183,6 +192,7 @@ Partial Public Class SudokuGame
 	End Sub
 
 	Public Sub LoadFromFile(ByVal FileName As String)
+		If _newgamethread IsNot Nothing Then _newgamethread.Join()
 		' The extension check is case-sensitive, so ".CSG" goes to the text loader.
 		Select Case IO.Path.GetExtension(FileName)
 			Case ".csg"
@@ -276,6 +286,7 @@ Partial Public Class SudokuGame
 	End Function
 
 	Public Sub FromASCII(ByVal ascii As String)
+		If _newgamethread IsNot Nothing Then _newgamethread.Join()
 		' Matches skip all other characters, so separators and line breaks are ignored. A '0' sets
 		' the value to 0 like '.', but it keeps the square's candidates.
 		Dim TheRegEx As New System.Text.RegularExpressions.Regex("\s*(?<digit>\.|\d)")
