@@ -36,8 +36,8 @@ Module Reversing
 					AndAlso Not PickedSquares.Contains(X & ", " & Y)
 				If Not PickedSquares.Contains(X & ", " & Y) Then PickedSquares.Add(X & ", " & Y)
 				' Once all 81 coordinates have been tried since the last removal, no further value
-				' can be removed.
-				If PickedSquares.Count = 81 Then
+				' can be removed; a filled 81st coordinate is still tried below.
+				If PickedSquares.Count = 81 AndAlso Not Found Then
 					Exit Sub
 				End If
 			Loop
