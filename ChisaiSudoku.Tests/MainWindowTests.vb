@@ -28,6 +28,12 @@ Public Class MainWindowTests
         Assert.Equal(5, g.Game.GameBoard.Square(0, 0).Value)
         Assert.Equal(GameStatus.Playing, g.SudokuGamegrid1.Status)
         g.Dispose()
+        IO.File.WriteAllText(file, "5")
+        g = New frmMain With {.FileToLoad = file}
+        Dim seen As List(Of String) = Answering(Sub() g.Show(), Reply(DialogResult.OK))
+        Assert.StartsWith("Unabled to open saved game in file " & file, seen.Single())
+        Assert.True(g.pnlSplash.Visible)
+        g.Dispose()
     End Sub
 
     <Fact>

@@ -87,12 +87,16 @@ Public Class frmMain
       Settings.SetValue("UpdateCheck", Now)
     End If
     If Me.FileToLoad <> "" Then
-      _game.LoadFromFile(Me.FileToLoad)
-      ' These follow the same sequence as Open Saved Game: clear cross-hatching, mark the grid as
-      ' playing, then start the clock.
-      Me.SudokuGamegrid1.CrossHatchNumber = 0
-      Me.SudokuGamegrid1.Status = GameStatus.Playing
-      tmrTimeTaken.Start()
+      Try
+        _game.LoadFromFile(Me.FileToLoad)
+        ' These follow the same sequence as Open Saved Game: clear cross-hatching, mark the grid as
+        ' playing, then start the clock. A file that fails to load gets the same message.
+        Me.SudokuGamegrid1.CrossHatchNumber = 0
+        Me.SudokuGamegrid1.Status = GameStatus.Playing
+        tmrTimeTaken.Start()
+      Catch ex As Exception
+        MsgBox("Unabled to open saved game in file " & Me.FileToLoad & "." & vbCrLf & "Reason: " & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OKOnly, "Chisai Sudoku - Load Gane Error")
+      End Try
     End If
   End Sub
 
