@@ -71,6 +71,10 @@ Public Class TutorialTests
         Assert.False(t.Visible)
         Assert.True(f.MaximizeBox)
         Assert.False(f.TopMost)
+        ' Closed instead of exited, the tutorial starts again in a new window.
+        t.Close()
+        f.mnuStartTutorial.PerformClick()
+        Assert.Equal("Welcome to Chisai Sudoku", CType(GetType(frmMain).GetField("_tutorial", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), frmTutorial).lblTitle.Text)
         f.Dispose()
     End Sub
 End Class

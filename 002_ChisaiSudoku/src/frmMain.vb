@@ -542,6 +542,8 @@ Public Class frmMain
     ' The form is centred before the tutorial is placed, so the tutorial lines up with the final
     ' position.
     Me.CenterToScreen()
+    ' A tutorial window that was closed is disposed, so a new one takes its place.
+    If _tutorial.IsDisposed Then _tutorial = New frmTutorial
     _tutorial.MainForm = Me
     _tutorial.Show()
     ' The position is set after Show, once the tutorial's width is known.
