@@ -93,6 +93,8 @@ Public Class GridTests
         g.mnuPencil3.PerformClick()
         Assert.Equal(0, square.Value)
         Assert.Equal({3}, square.Possibilities.Cast(Of Integer))
+        g.mnuPencil7.PerformClick()
+        Assert.Equal({3, 7}, square.Possibilities.Cast(Of Integer))
         g.mnuClearCell.PerformClick()
         Assert.Empty(square.Possibilities)
     End Sub

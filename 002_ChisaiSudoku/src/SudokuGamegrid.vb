@@ -563,8 +563,9 @@ Public Class SudokuGamegrid
         If Not Gameboard Is Nothing Then
             Dim cSquare As SudokuSquare = Gameboard.Square(Me.SelectedSquare.X, Me.SelectedSquare.Y)
             Dim mnu As MenuItem = CType(sender, MenuItem)
-            ' SetSelected(0) runs first, so the toggle below acts on whatever state it leaves.
-            Me.SetSelected(0)
+            ' A value in the square is cleared first, so the toggle below acts on whatever state that
+            ' leaves; the marks of an empty square stay.
+            If cSquare.Value > 0 Then Me.SetSelected(0)
             cSquare.Possibilities(mnu.MergeOrder) = Not cSquare.Possibilities(mnu.MergeOrder)
             Me.Refresh()
         End If
