@@ -32,8 +32,9 @@ Public Class frmUpdate
     Private Sub CheckForUpdates()
         Dim thisversion As System.Version = Reflection.Assembly.GetExecutingAssembly.GetName.Version
         Try
-            ' The reply's first line is the version, the second the download address.
-            Dim sr As New System.IO.StreamReader(wc.OpenRead("http://www.ralbero.net/version.php?app=chisaisudoku1"))
+            ' The reply's first line is the version, the second the download address. It comes over
+            ' HTTPS, so that no one on the way can change what the download offers.
+            Dim sr As New System.IO.StreamReader(wc.OpenRead("https://www.ralbero.net/version.php?app=chisaisudoku1"))
             _version = sr.ReadLine
             _url = sr.ReadLine
             sr.Close()
