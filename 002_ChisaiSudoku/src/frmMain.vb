@@ -653,12 +653,11 @@ Public Class frmMain
       ' 32x32 cells
       cellsizeheight = 32
       cellsizewidth = 32
-      ' The centring uses a fixed width of 330. The grid built below comes to 3*4 + 32*9 = 300
-      ' with BorderThickness 3.
-      gridoriginx = e.MarginBounds.Left + e.MarginBounds.Width \ 2 - 330 \ 2
-      gridoriginy = e.MarginBounds.Top + e.MarginBounds.Height \ 2 - 330 \ 2
+      ' The grid comes to 3*4 + 32*9 = 300 with BorderThickness 3, and is centred on the margins.
       gridwidth = SudokuGamegrid1.BorderThickness * 4 + cellsizewidth * 9
       gridheight = SudokuGamegrid1.BorderThickness * 4 + cellsizeheight * 9
+      gridoriginx = e.MarginBounds.Left + e.MarginBounds.Width \ 2 - gridwidth \ 2
+      gridoriginy = e.MarginBounds.Top + e.MarginBounds.Height \ 2 - gridheight \ 2
       ' The size is in points because no unit is given, unlike the pixel font used when scaling.
       f = New Font("Verdana", 24)
     End If
@@ -672,6 +671,7 @@ Public Class frmMain
       Dim f2 As Font = New Font("Verdana", 10)
       Dim v As SizeF = e.Graphics.MeasureString(gnum, f2)
       e.Graphics.DrawString(gnum, f2, Brushes.Black, (e.MarginBounds.Left + e.MarginBounds.Width \ 2) - CType(v.Width, Long) \ 2, gridoriginy - v.Height - 4)
+      f2.Dispose()
     End If
     ' The whole grid area is filled with the border colour first. Cells painted over it leave the
     ' border strips showing.
@@ -720,6 +720,9 @@ Public Class frmMain
     e.HasMorePages = False
     b.Dispose()
     p.Dispose()
+    bm.Dispose()
+    f.Dispose()
+    f2p.Dispose()
   End Sub
 
 #End Region
