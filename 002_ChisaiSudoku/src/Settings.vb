@@ -10,6 +10,7 @@ Module Settings
             For Each v As String In sk.GetValueNames
                 SetValue(v, sk.GetValue(v))
             Next
+            sk.Close()
             r.DeleteSubKey("1.0.3.0")
         End If
     End Sub

@@ -34,10 +34,10 @@ Public Class frmUpdate
         Try
             ' The reply's first line is the version, the second the download address. It comes over
             ' HTTPS, so that no one on the way can change what the download offers.
-            Dim sr As New System.IO.StreamReader(wc.OpenRead("https://www.ralbero.net/version.php?app=chisaisudoku1"))
-            _version = sr.ReadLine
-            _url = sr.ReadLine
-            sr.Close()
+            Using sr As New System.IO.StreamReader(wc.OpenRead("https://www.ralbero.net/version.php?app=chisaisudoku1"))
+                _version = sr.ReadLine
+                _url = sr.ReadLine
+            End Using
             ' A missing or malformed version throws here and shows the error text.
             Dim updateversion As New System.Version(_version)
             ' Only a strictly newer version offers the download; an equal one counts as up to
