@@ -91,9 +91,9 @@ Partial Module GeneticBoard
 		Dim x As Integer
 		Dim y As Integer
 		Dim z As Integer
-		Dim TempNoncesFitness, TempRowFitness, TempColFitness As Single
+		Dim TempNonetFitness, TempRowFitness, TempColFitness As Single
 
-		TempNoncesFitness = 0
+		TempNonetFitness = 0
 		TempRowFitness = 0
 		TempColFitness = 0
 		TotalFitness = 1
@@ -117,13 +117,13 @@ Partial Module GeneticBoard
 					' 0.33 floor below depends on scan order.
 					TempRowFitness = Math.Max(TempRowFitness, x)
 					TempColFitness = Math.Max(TempColFitness, y)
-					TempNoncesFitness = Math.Max(TempNoncesFitness, z)
+					TempNonetFitness = Math.Max(TempNonetFitness, z)
 					If Fitness(i, j).Age > 100 Then
 						Fitness(i, j).Fitness = (x + y + z) / 3
 					Else
 						Fitness(i, j).Fitness = Math.Max(Fitness(i, j).Fitness, (x + y + z) / 3)
 					End If
-					If Fitness(i, j).Fitness < (TempNoncesFitness + TempRowFitness + TempColFitness) / 3.0 Then
+					If Fitness(i, j).Fitness < (TempNonetFitness + TempRowFitness + TempColFitness) / 3.0 Then
 						Fitness(i, j).Fitness = 0.33
 					End If
 					' Only unfit squares enter the product; fit squares leave it unchanged.

@@ -16,7 +16,7 @@ Module Reversing
 		Dim TempValue As Integer
 		Dim PickedSquares As New ArrayList
 		Dim Found As Boolean
-		Dim KampToStop As Boolean
+		Dim TimeToStop As Boolean
 
 		Game = g
 		For i As Integer = 0 To 8
@@ -25,7 +25,7 @@ Module Reversing
 			Next
 		Next
 
-		Do Until KampToStop
+		Do Until TimeToStop
 			Found = False
 			Do Until Found
 				X = Game.Randomizer.Next(0, 9)
@@ -52,7 +52,7 @@ Module Reversing
 				' become eligible again.
 				PickedSquares.Clear()
 			End If
-			KampToStop = PickedSquares.Count = 81
+			TimeToStop = PickedSquares.Count = 81
 		Loop
 	End Sub
 
