@@ -68,19 +68,17 @@ Partial Public Class SudokuGame
 	''' are the calls below that change the board or share the solver's state with it.
 	''' </summary>
 	Public Sub NewGame(ByVal GameNumber As Integer, Optional ByVal NewGameDifficulty As GameDifficulty = GameDifficulty.Easy)
-		Dim NewGameThreadStart As New System.Threading.ThreadStart(AddressOf NewGameThread)
-		Dim MainThread As New System.Threading.Thread(NewGameThreadStart)
+		Dim WorkerThread As New System.Threading.Thread(AddressOf NewGameThread)
 
 		If _newgamethread IsNot Nothing Then _newgamethread.Join()
-		_newgamethread = MainThread
+		_newgamethread = WorkerThread
 		Difficulty = NewGameDifficulty
 		_gamenumber = GameNumber
 		_randomizer = New Random(GameNumber)
 		' The board is replaced before the thread starts, and NewGame returns at once. While
 		' generation runs, GameBoard returns the new, partly built board.
-		_gameboard = Nothing
 		_gameboard = New SudokuGameboard()
-		MainThread.Start()
+		WorkerThread.Start()
 	End Sub
 
 	Private Sub NewGameThread()
@@ -224,12 +222,7 @@ Partial Public Class SudokuGame
 		'csg str GameNumber bool lock byte val byte corrval (bool bool bool bool bool bool bool bool bool possval){81}
 		Dim FStream As New System.IO.FileStream(FileName, FileMode.Create)
 		Dim BWriter As New System.IO.BinaryWriter(FStream)
-		Dim FileType As Char()
-		ReDim FileType(2)
-
-		FileType(0) = "c"c
-		FileType(1) = "s"c
-		FileType(2) = "g"c
+		Dim FileType As Char() = {"c"c, "s"c, "g"c}
 
 		' The Char() is written without a length prefix, unlike the version string that follows.
 		BWriter.Write(FileType)

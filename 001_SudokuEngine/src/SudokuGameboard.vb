@@ -43,7 +43,7 @@ Public Class SudokuGameboard
 	Public ReadOnly Property Square(ByVal x As Integer, ByVal y As Integer) As SudokuSquare
 		Get
 			If x < 0 Or x > 8 Or y < 0 Or y > 8 Then Return Nothing
-			Return Me.Nonet(CInt(x \ 3), CInt(y \ 3)).Square(x Mod 3, y Mod 3)
+			Return Me.Nonet(x \ 3, y \ 3).Square(x Mod 3, y Mod 3)
 		End Get
 	End Property
 
