@@ -145,22 +145,22 @@ Public Class frmTutorial
         pnlObjects.Visible = False
         pnlObjects.Controls.Clear()
 
-        Dim step1 As XmlElement = CType(Steps.DocumentElement.ChildNodes(CurrentStep), XmlElement)
+        Dim stepElement As XmlElement = CType(Steps.DocumentElement.ChildNodes(CurrentStep), XmlElement)
 
-        lblTitle.Text = step1.GetAttribute("title")
+        lblTitle.Text = stepElement.GetAttribute("title")
 
-        If step1.GetAttribute("ContinueTrigger") <> "" Then
+        If stepElement.GetAttribute("ContinueTrigger") <> "" Then
             btnNext.Visible = False
             WaitingOnTrigger = True
 
             ' Enum.Parse throws unless the attribute names a ContinueTrigger member.
-            Trigger = CType([Enum].Parse(GetType(ContinueTrigger), step1.GetAttribute("ContinueTrigger")), ContinueTrigger)
+            Trigger = CType([Enum].Parse(GetType(ContinueTrigger), stepElement.GetAttribute("ContinueTrigger")), ContinueTrigger)
             ' Missing attributes default to False or -1, and -1 means "any value" when
             ' EventOccured matches the move.
-            ShowNextOnTrigger = Convert.ToBoolean(IIf(step1.GetAttribute("ShowNextOnTrigger") = "", False, step1.GetAttribute("ShowNextOnTrigger")))
-            TriggerX = Convert.ToInt32(IIf(step1.GetAttribute("TriggerX") = "", -1, step1.GetAttribute("TriggerX")))
-            TriggerY = Convert.ToInt32(IIf(step1.GetAttribute("TriggerY") = "", -1, step1.GetAttribute("TriggerY")))
-            TriggerValue = Convert.ToInt32(IIf(step1.GetAttribute("TriggerValue") = "", -1, step1.GetAttribute("TriggerValue")))
+            ShowNextOnTrigger = Convert.ToBoolean(IIf(stepElement.GetAttribute("ShowNextOnTrigger") = "", False, stepElement.GetAttribute("ShowNextOnTrigger")))
+            TriggerX = Convert.ToInt32(IIf(stepElement.GetAttribute("TriggerX") = "", -1, stepElement.GetAttribute("TriggerX")))
+            TriggerY = Convert.ToInt32(IIf(stepElement.GetAttribute("TriggerY") = "", -1, stepElement.GetAttribute("TriggerY")))
+            TriggerValue = Convert.ToInt32(IIf(stepElement.GetAttribute("TriggerValue") = "", -1, stepElement.GetAttribute("TriggerValue")))
         Else
             WaitingOnTrigger = False
             btnNext.Visible = True
@@ -168,7 +168,7 @@ Public Class frmTutorial
 
         Dim lbl As LinkLabel
         Dim ctrl As PictureBox = Nothing
-        For Each element As XmlNode In step1.ChildNodes
+        For Each element As XmlNode In stepElement.ChildNodes
             Select Case element.Name
                 Case "text"
                     Dim pos As Integer = 0
@@ -216,8 +216,8 @@ Public Class frmTutorial
             End Select
         Next
 
-        If step1.GetAttribute("image") <> "" Then
-            Dim pb As Bitmap = New Bitmap(GetType(frmMain), step1.GetAttribute("image"))
+        If stepElement.GetAttribute("image") <> "" Then
+            Dim pb As Bitmap = New Bitmap(GetType(frmMain), stepElement.GetAttribute("image"))
             ' ctrl is the last picture box built by an "image" child of this step, so a step with
             ' an image attribute needs at least one such child before it.
             ctrl.Image = pb
@@ -225,9 +225,9 @@ Public Class frmTutorial
             ctrl.Visible = True
         End If
 
-        If step1.GetAttribute("action") <> "" Then
+        If stepElement.GetAttribute("action") <> "" Then
             ' The step action runs after the step's controls are built.
-            GetType(frmTutorial).InvokeMember(step1.GetAttribute("action"), Reflection.BindingFlags.InvokeMethod Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, Me, Nothing)
+            GetType(frmTutorial).InvokeMember(stepElement.GetAttribute("action"), Reflection.BindingFlags.InvokeMethod Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, Me, Nothing)
         End If
 
         ' The last step never shows Next, even when its trigger sets ShowNextOnTrigger.
