@@ -399,7 +399,7 @@ Public Class SudokuGamegrid
         Me.Refresh()
     End Sub
 
-#Region "Initialization"
+#Region "Input"
     Private Sub SudokuGamegrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If DisplayOnly Then Return
         Select Case e.KeyCode
@@ -552,7 +552,6 @@ Public Class SudokuGamegrid
     Private Sub mnuMarkAsNumber_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuMark7.Click, mnuMark6.Click, mnuMark5.Click, mnuMark4.Click, mnuMark3.Click, mnuMark2.Click, mnuMark9.Click, mnuMark8.Click, mnuMark1.Click
         'mark this square as that number
         If Not Gameboard Is Nothing Then
-            Dim cSquare As SudokuSquare = Gameboard.Square(Me.SelectedSquare.X, Me.SelectedSquare.Y)
             Dim mnu As MenuItem = CType(sender, MenuItem)
             Me.SetSelected(mnu.MergeOrder)
             Me.Refresh()

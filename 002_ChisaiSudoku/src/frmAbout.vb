@@ -1,5 +1,3 @@
-Imports System.Drawing.Bitmap
-
 ''' <summary>
 ''' About window with no border or control box, so the close picture box and the OK button are its
 ''' only visible ways to close.

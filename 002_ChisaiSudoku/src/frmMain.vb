@@ -6,7 +6,6 @@ Public Class frmMain
 
 #Region " Class variables "
   Private WithEvents _game As New SudokuGame
-  Private _gameboard As New SudokuGameboard
   Private _newgamedifficulty As GameDifficulty = GameDifficulty.Easy
   Private _printincolor As Boolean = False
   Private _scaletopage As Boolean = False
@@ -670,7 +669,7 @@ Public Class frmMain
       Dim gnum As String = "Game #" & SudokuGamegrid1.Game.GameNumber
       Dim f2 As Font = New Font("Verdana", 10)
       Dim v As SizeF = e.Graphics.MeasureString(gnum, f2)
-      e.Graphics.DrawString(gnum, f2, Brushes.Black, (e.MarginBounds.Left + e.MarginBounds.Width \ 2) - CType(v.Width, Long) \ 2, gridoriginy - v.Height - 4)
+      e.Graphics.DrawString(gnum, f2, Brushes.Black, (e.MarginBounds.Left + e.MarginBounds.Width \ 2) - v.Width \ 2, gridoriginy - v.Height - 4)
       f2.Dispose()
     End If
     ' The whole grid area is filled with the border colour first. Cells painted over it leave the
@@ -703,8 +702,8 @@ Public Class frmMain
             b.Color = IIf(_printincolor, SudokuGamegrid1.PenColor, Color.DarkGray)
           End If
           Dim textsize As SizeF = e.Graphics.MeasureString(v2.Value, f)
-          Dim textleft As Integer = gridoriginx + startx + (cellsizewidth \ 2) - CType(textsize.Width, Long) \ 2
-          Dim texttop As Integer = gridoriginy + starty + (cellsizeheight \ 2) - CType(textsize.Height, Long) \ 2
+          Dim textleft As Integer = gridoriginx + startx + (cellsizewidth \ 2) - textsize.Width \ 2
+          Dim texttop As Integer = gridoriginy + starty + (cellsizeheight \ 2) - textsize.Height \ 2
           e.Graphics.DrawString(v2.Value, f, b, textleft, texttop)
         End If
       Next
@@ -714,7 +713,7 @@ Public Class frmMain
     Dim v3 As SizeF = e.Graphics.MeasureString(taglink, f2p)
     ' The footer is placed relative to the shifted origin, 10 units below gridoriginy +
     ' gridheight.
-    e.Graphics.DrawString(taglink, f2p, Brushes.Black, (e.MarginBounds.Left + e.MarginBounds.Width \ 2) - CType(v3.Width, Long) \ 2, gridoriginy + gridheight + 10)
+    e.Graphics.DrawString(taglink, f2p, Brushes.Black, (e.MarginBounds.Left + e.MarginBounds.Width \ 2) - v3.Width \ 2, gridoriginy + gridheight + 10)
 
     ' The board always fits on a single page.
     e.HasMorePages = False

@@ -1,4 +1,4 @@
-Imports System.Net, System.Xml
+Imports System.Net
 
 Public Class frmUpdate
 
